@@ -11,13 +11,17 @@ Partial Public Class Accessors
         ''' </summary>
         Private _inner As INumeric
 
-        Public Overrides Function HasValue() As Boolean
+        Public Sub New(__inner As INumeric)
+            _inner = __inner
+        End Sub
+
+        Public Overrides Function ToBoolean() As Boolean
             Dim result = _inner.HasValue()
             Threading.Thread.MemoryBarrier()
             Return result
         End Function
 
-        Public Overrides Function ReadSByte() As SByte
+        Public Overrides Function ToSByte() As SByte
             Dim result = _inner.ReadSByte()
             Threading.Thread.MemoryBarrier()
             Return result
@@ -27,13 +31,13 @@ Partial Public Class Accessors
             Return _inner.IsAvailable()
         End Function
 
-        Public Overrides Function ReadUInt64() As ULong
+        Public Overrides Function ToUInt64() As ULong
             Dim result = _inner.ReadUInt64()
             Threading.Thread.MemoryBarrier()
             Return result
         End Function
 
-        Public Overrides Function ReadByte() As Byte
+        Public Overrides Function ToByte() As Byte
             Dim result = _inner.ReadByte()
             Threading.Thread.MemoryBarrier()
             Return result
@@ -43,27 +47,27 @@ Partial Public Class Accessors
             Return _inner.GetValueType()
         End Function
 
-        Public Overrides Function Duplicate() As INumeric
+        Public Overrides Function Clone() As INumeric
             ' This wrapper cannot be copied, and asking for a copy always throws.
             Throw New InvalidOperationException()
         End Function
 
-        Public Overrides Sub Store(__value As Object)
+        Public Overrides Sub SetValue(__value As Object)
             Threading.Thread.MemoryBarrier()
             _inner.Store(__value)
         End Sub
 
-        Public Overrides Function ReadUInt32() As UInteger
+        Public Overrides Function ToUInt32() As UInteger
             Dim result = _inner.ReadUInt32()
             Threading.Thread.MemoryBarrier()
             Return result
         End Function
 
-        Public Overrides Function AsMember() As AccessorBase
+        Public Overrides Function ToConvertible() As AccessorBase
             Return Me
         End Function
 
-        Public Overrides Function ReadObject() As Object
+        Public Overrides Function ToObject() As Object
             Dim result = _inner.ReadObject()
             Threading.Thread.MemoryBarrier()
             Return result
@@ -73,25 +77,25 @@ Partial Public Class Accessors
             Return _inner.GetTypeCode()
         End Function
 
-        Public Overrides Function ReadInt16() As Short
+        Public Overrides Function ToInt16() As Short
             Dim result = _inner.ReadInt16()
             Threading.Thread.MemoryBarrier()
             Return result
         End Function
 
-        Public Overrides Function ReadInt32() As Integer
+        Public Overrides Function ToInt32() As Integer
             Dim result = _inner.ReadInt32()
             Threading.Thread.MemoryBarrier()
             Return result
         End Function
 
-        Public Overrides Function ReadSingle() As Single
+        Public Overrides Function ToSingle() As Single
             Dim result = _inner.ReadSingle()
             Threading.Thread.MemoryBarrier()
             Return result
         End Function
 
-        Public Overrides Function ReadDouble() As Double
+        Public Overrides Function ToDouble() As Double
             Dim result = _inner.ReadDouble()
             Threading.Thread.MemoryBarrier()
             Return result
@@ -102,13 +106,13 @@ Partial Public Class Accessors
             _inner.SetField(__field, __objValue)
         End Sub
 
-        Public Overrides Function ReadInt64() As Long
+        Public Overrides Function ToInt64() As Long
             Dim result = _inner.ReadInt64()
             Threading.Thread.MemoryBarrier()
             Return result
         End Function
 
-        Public Overrides Function ReadUInt16() As UShort
+        Public Overrides Function ToUInt16() As UShort
             Dim result = _inner.ReadUInt16()
             Threading.Thread.MemoryBarrier()
             Return result
@@ -121,27 +125,32 @@ Partial Public Class Accessors
         Private _head As INumeric
         Private _tail As INumeric
 
+        Public Sub New(__tail As INumeric, __head As INumeric)
+            _tail = __tail
+            _head = __head
+        End Sub
+
         Public Overrides Function GetValueType() As Type
             Return _tail.GetValueType()
         End Function
 
-        Public Overrides Sub Store(__value As Object)
+        Public Overrides Sub SetValue(__value As Object)
             ' The tail is written first, and the head receives the value read back from the tail,
             ' not the raw argument. This way the head sees whatever conversion the tail applied.
             _tail.Store(__value)
             _head.Store(_tail.ReadObject())
         End Sub
 
-        Public Overrides Function ReadObject() As Object
+        Public Overrides Function ToObject() As Object
             Return _tail.ReadObject()
         End Function
 
-        Public Overrides Function HasValue() As Boolean
+        Public Overrides Function ToBoolean() As Boolean
             ' Only the tail is checked. The head is not required for HasValue to return True.
             Return _tail IsNot Nothing
         End Function
 
-        Public Overrides Function Duplicate() As INumeric
+        Public Overrides Function Clone() As INumeric
             Return New PairAccessor(_tail, _head)
         End Function
     End Class
@@ -151,15 +160,20 @@ Partial Public Class Accessors
         Private _owner As INumeric
         Private _field As Reflection.FieldInfo
 
-        Public Overrides Function Duplicate() As INumeric
+        Public Sub New(__field As Reflection.FieldInfo, __owner As INumeric)
+            _field = __field
+            _owner = __owner
+        End Sub
+
+        Public Overrides Function Clone() As INumeric
             Return New FieldAccessor(_field, _owner)
         End Function
 
-        Public Overrides Function GetFieldValue() As Object
+        Public Overrides Function ToObject() As Object
             ' A pointer owner holding a struct is read by copying the struct out of native memory
             ' with Marshal.PtrToStructure, and the field is read from that copy. All other owners,
             ' including pointers to non-value types, fall through to ReadObject.
-            If _owner.GetValueType().IsPointer Then
+            If _owner.GetValueType().IsPointer OrElse _owner.GetValueType() Is GetType(IntPtr) Then
                 Dim declType = _field.DeclaringType
                 If declType.IsValueType Then
                     Return _field.GetValue(Marshal.PtrToStructure(_owner.ReadIntPtr(), _field.DeclaringType))
@@ -172,7 +186,7 @@ Partial Public Class Accessors
             Return _field.FieldType
         End Function
 
-        Public Overrides Sub Store(__value As Object)
+        Public Overrides Sub SetValue(__value As Object)
             ' Writing goes through the owner so that an owner holding a value-type copy, such as
             ' an array element, can write the changed box back.
             _owner.SetField(_field, __value)
@@ -183,6 +197,11 @@ Partial Public Class Accessors
         Inherits ElementAccessor
         Private _index As Integer
         Private _array As Array
+
+        Public Sub New(__array As Array, __index As Integer)
+            _array = __array
+            _index = __index
+        End Sub
 
         Public Overrides Function GetValueType() As Type
             Return _array.GetType.GetElementType
@@ -195,21 +214,25 @@ Partial Public Class Accessors
         ''' </summary>
         Public Overrides Sub SetField(__field As Reflection.FieldInfo, __objValue As Object)
             Dim v = GetElement()
-            __field.SetValue(v, __objValue)
             If TypeOf v Is ValueType Then
-                Store(v)
+                ' Held as ValueType, the box is not copied when passed on, as an Object would be.
+                Dim box As ValueType = DirectCast(v, ValueType)
+                __field.SetValue(box, __objValue)
+                Store(box)
+            Else
+                __field.SetValue(v, __objValue)
             End If
         End Sub
 
-        Public Overrides Function GetElement() As Object
+        Public Overrides Function ToObject() As Object
             Return _array.GetValue(_index)
         End Function
 
-        Public Overrides Function Duplicate() As INumeric
+        Public Overrides Function Clone() As INumeric
             Return New ArrayAccessor(_array, _index)
         End Function
 
-        Public Overrides Sub Store(__value As Object)
+        Public Overrides Sub SetValue(__value As Object)
             ' Converts to the array's exact element type first, because Array.SetValue does not
             ' narrow. Convert throws OverflowException when the value does not fit, so 300 into a
             ' Byte array fails. A Double is rounded, so 2.5 stored into an Int32 array becomes 2.
@@ -248,26 +271,26 @@ Partial Public Class Accessors
             _method = __method
         End Sub
 
-        Public Overrides Sub Store(__value As Object)
+        Public Overrides Sub SetValue(__value As Object)
             ' Any object that is not a MethodBase throws InvalidCastException.
             _method = DirectCast(__value, Reflection.MethodBase)
         End Sub
 
-        Public Overrides Function ReadIntPtr() As IntPtr
+        Public Overrides Function ToIntPtr() As IntPtr
             ' Returns the native entry point of the current method, so a later Store changes what
             ' this returns.
             Return _method.MethodHandle.GetFunctionPointer
         End Function
 
-        Public Overrides Function Duplicate() As INumeric
+        Public Overrides Function Clone() As INumeric
             Return New MethodAccessor(_method)
         End Function
 
-        Public Overrides Function GetMethodBase() As Object
+        Public Overrides Function ToObject() As Object
             Return _method
         End Function
 
-        Public Overrides Function HasValue() As Boolean
+        Public Overrides Function ToBoolean() As Boolean
             Return _method IsNot Nothing
         End Function
     End Class
@@ -286,45 +309,45 @@ Partial Public Class Accessors
         ''' The pointer and its numeric wrapper are replaced together, so numeric reads always match
         ''' the stored pointer.
         ''' </summary>
-        Public Overrides Sub Store(__value As Object)
+        Public Overrides Sub SetValue(__value As Object)
             _pointer = DirectCast(__value, IntPtr)
             _inner = WrapIntPtr(_pointer)
         End Sub
 
-        Public Overrides Function Duplicate() As INumeric
+        Public Overrides Function Clone() As INumeric
             Return New IntPtrAccessor(_pointer)
         End Function
 
-        Public Overrides Function ReadBoxedIntPtr() As Object
+        Public Overrides Function ToObject() As Object
             ' The IntPtr is boxed on return, so the box does not follow later Store calls.
             Return _pointer
         End Function
 
-        Public Overrides Function ReadIntPtr() As IntPtr
+        Public Overrides Function ToIntPtr() As IntPtr
             Return _pointer
         End Function
-        Public Overrides Function ReadSByte() As SByte
+        Public Overrides Function ToSByte() As SByte
             Return _inner.ReadSByte()
         End Function
-        Public Overrides Function ReadByte() As Byte
+        Public Overrides Function ToByte() As Byte
             Return _inner.ReadByte()
         End Function
-        Public Overrides Function ReadInt16() As Short
+        Public Overrides Function ToInt16() As Short
             Return _inner.ReadInt16()
         End Function
-        Public Overrides Function ReadUInt16() As UShort
+        Public Overrides Function ToUInt16() As UShort
             Return _inner.ReadUInt16()
         End Function
-        Public Overrides Function ReadInt32() As Integer
+        Public Overrides Function ToInt32() As Integer
             Return _inner.ReadInt32()
         End Function
-        Public Overrides Function ReadUInt32() As UInteger
+        Public Overrides Function ToUInt32() As UInteger
             Return _inner.ReadUInt32()
         End Function
-        Public Overrides Function ReadInt64() As Long
+        Public Overrides Function ToInt64() As Long
             Return _inner.ReadInt64()
         End Function
-        Public Overrides Function ReadUInt64() As ULong
+        Public Overrides Function ToUInt64() As ULong
             Return _inner.ReadUInt64()
         End Function
         Private Shared Function WrapIntPtr(__ptr As IntPtr) As INumeric
@@ -337,10 +360,10 @@ Partial Public Class Accessors
                     Return New Int64Value(__ptr.ToInt64)
             End Select
         End Function
-        Public Overrides Function ReadSingle() As Single
+        Public Overrides Function ToSingle() As Single
             Return _inner.ReadSingle()
         End Function
-        Public Overrides Function ReadDouble() As Double
+        Public Overrides Function ToDouble() As Double
             Return _inner.ReadDouble()
         End Function
         Public Overrides Function GetValueType() As Type
@@ -352,10 +375,10 @@ Partial Public Class Accessors
         Public Overrides Function ChangeType(__type As System.Type, __instance As Boolean) As Object
             Return _inner.ChangeType(__type, __instance)
         End Function
-        Public Overrides Function ReadUIntPtr() As UIntPtr
+        Public Overrides Function ToUIntPtr() As UIntPtr
             Return _inner.ReadUIntPtr()
         End Function
-        Public Overrides Function HasValue() As Boolean
+        Public Overrides Function ToBoolean() As Boolean
             ' A zero pointer counts as having no value.
             Return _pointer <> IntPtr.Zero
         End Function
@@ -365,6 +388,11 @@ Partial Public Class Accessors
         Inherits AccessorBase
         Private _inner As INumeric
         Private _pointer As UIntPtr
+
+        Public Sub New(__ptr As UIntPtr)
+            _pointer = __ptr
+            _inner = WrapUIntPtr(_pointer)
+        End Sub
 
         Private Shared Function WrapUIntPtr(__ptr As UIntPtr) As INumeric
             Select Case IntPtr.Size
@@ -378,16 +406,16 @@ Partial Public Class Accessors
             End Select
         End Function
 
-        Public Overrides Function Duplicate() As INumeric
+        Public Overrides Function Clone() As INumeric
             Return New UIntPtrAccessor(_pointer)
         End Function
 
-        Public Overrides Sub Store(__value As Object)
+        Public Overrides Sub SetValue(__value As Object)
             _pointer = DirectCast(__value, UIntPtr)
             _inner = WrapUIntPtr(_pointer)
         End Sub
 
-        Public Overrides Function ReadBoxedUIntPtr() As Object
+        Public Overrides Function ToObject() As Object
             ' The UIntPtr is boxed on return, so the box does not follow later Store calls.
             Dim _P = _pointer
             Return _P
@@ -397,47 +425,47 @@ Partial Public Class Accessors
             Return _inner.ChangeType(__type, __instance)
         End Function
 
-        Public Overrides Function ReadIntPtr() As IntPtr
+        Public Overrides Function ToIntPtr() As IntPtr
             Return _inner.ReadIntPtr()
         End Function
-        Public Overrides Function ReadSByte() As SByte
+        Public Overrides Function ToSByte() As SByte
             Return _inner.ReadSByte()
         End Function
-        Public Overrides Function ReadByte() As Byte
+        Public Overrides Function ToByte() As Byte
             Return _inner.ReadByte()
         End Function
-        Public Overrides Function ReadInt16() As Short
+        Public Overrides Function ToInt16() As Short
             Return _inner.ReadInt16()
         End Function
-        Public Overrides Function ReadUInt16() As UShort
+        Public Overrides Function ToUInt16() As UShort
             Return _inner.ReadUInt16()
         End Function
-        Public Overrides Function ReadInt32() As Integer
+        Public Overrides Function ToInt32() As Integer
             Return _inner.ReadInt32()
         End Function
-        Public Overrides Function ReadUInt32() As UInteger
+        Public Overrides Function ToUInt32() As UInteger
             Return _inner.ReadUInt32()
         End Function
-        Public Overrides Function ReadInt64() As Long
+        Public Overrides Function ToInt64() As Long
             Return _inner.ReadInt64()
         End Function
-        Public Overrides Function ReadUInt64() As ULong
+        Public Overrides Function ToUInt64() As ULong
             Return _inner.ReadUInt64()
         End Function
-        Public Overrides Function ReadSingle() As Single
+        Public Overrides Function ToSingle() As Single
             Return _inner.ReadSingle()
         End Function
-        Public Overrides Function ReadDouble() As Double
+        Public Overrides Function ToDouble() As Double
             Return _inner.ReadDouble()
         End Function
         Public Overrides Function GetTypeCode() As System.TypeCode
             Return _inner.GetTypeCode()
         End Function
-        Public Overrides Function HasValue() As Boolean
+        Public Overrides Function ToBoolean() As Boolean
             ' A zero pointer counts as having no value.
             Return _pointer <> UIntPtr.Zero
         End Function
-        Public Overrides Function ReadUIntPtr() As UIntPtr
+        Public Overrides Function ToUIntPtr() As UIntPtr
             Return _pointer
         End Function
     End Class
@@ -447,7 +475,11 @@ Partial Public Class Accessors
         Private _inner As INumeric
         Private _enumValue As [Enum]
 
-        Public Overrides Function ReadSByte() As SByte
+        Public Sub New(__value As [Enum])
+            SetValue(__value)
+        End Sub
+
+        Public Overrides Function ToSByte() As SByte
             Return _inner.ReadSByte()
         End Function
 
@@ -459,7 +491,7 @@ Partial Public Class Accessors
             Return _inner.ChangeType(__type, __instance)
         End Function
 
-        Public Overrides Function ReadIntPtr() As IntPtr
+        Public Overrides Function ToIntPtr() As IntPtr
             ' Reads at the process pointer width and widens to Long for the IntPtr constructor. A
             ' 32-bit read therefore always fits on a 4-byte process.
             Dim value As Long
@@ -471,7 +503,7 @@ Partial Public Class Accessors
             Return New IntPtr(value)
         End Function
 
-        Public Overrides Function ReadUIntPtr() As UIntPtr
+        Public Overrides Function ToUIntPtr() As UIntPtr
             ' Reads at the process pointer width and widens to ULong for the UIntPtr constructor.
             Dim value As ULong
             If IntPtr.Size <> 4 Then
@@ -482,23 +514,23 @@ Partial Public Class Accessors
             Return New UIntPtr(value)
         End Function
 
-        Public Overrides Function ReadInt32() As Integer
+        Public Overrides Function ToInt32() As Integer
             Return _inner.ReadInt32()
         End Function
 
-        Public Overrides Function ReadDouble() As Double
+        Public Overrides Function ToDouble() As Double
             Return _inner.ReadDouble()
         End Function
 
-        Public Overrides Function ReadSingle() As Single
+        Public Overrides Function ToSingle() As Single
             Return _inner.ReadSingle()
         End Function
 
-        Public Overrides Function ReadUInt16() As UShort
+        Public Overrides Function ToUInt16() As UShort
             Return _inner.ReadUInt16()
         End Function
 
-        Public Overrides Function Duplicate() As INumeric
+        Public Overrides Function Clone() As INumeric
             ' Sharing the boxed enum is fine because Store replaces _enumValue and never mutates
             ' it.
             Return New EnumAccessor(_enumValue)
@@ -508,11 +540,11 @@ Partial Public Class Accessors
             Return _enumValue.GetType()
         End Function
 
-        Public Overrides Function GetEnumValue() As Object
+        Public Overrides Function ToObject() As Object
             Return _enumValue
         End Function
 
-        Public Overrides Sub Store(__value As Object)
+        Public Overrides Sub SetValue(__value As Object)
             ' Nothing is rejected with ArgumentException before the cast. A value that is not an
             ' enum fails the DirectCast with InvalidCastException.
             If __value Is Nothing Then
@@ -524,15 +556,15 @@ Partial Public Class Accessors
             _inner = WrapEnum(_enumValue)
         End Sub
 
-        Public Overrides Function ReadUInt32() As UInteger
+        Public Overrides Function ToUInt32() As UInteger
             Return _inner.ReadUInt32()
         End Function
 
-        Public Overrides Function ReadByte() As Byte
+        Public Overrides Function ToByte() As Byte
             Return _inner.ReadByte()
         End Function
 
-        Public Overrides Function ReadInt16() As Short
+        Public Overrides Function ToInt16() As Short
             Return _inner.ReadInt16()
         End Function
     End Class

@@ -5,10 +5,22 @@ Partial Public Class Accessors
         Public Sub New(ByVal value As Single)
             Me._singleValue = value
         End Sub
+        Public Overrides Function ToObject() As Object
+            Return Me._singleValue
+        End Function
+        Public Overrides Sub SetValue(ByVal value As Object)
+            Me._singleValue = Convert.ToSingle(value)
+        End Sub
+        Public Overrides Function Clone() As INumeric
+            Return New SingleValue(Me._singleValue)
+        End Function
     End Class
     Partial Private NotInheritable Class DoubleValue
         Inherits AccessorBase
         Private _value As Double
+        Public Sub New(ByVal value As Double)
+            Me._value = value
+        End Sub
         ''' <summary>
         ''' Fix truncates before CInt. Without it, CInt would round half to even, so 3.5 would give
         ''' 4 instead of 3.
@@ -97,7 +109,7 @@ Partial Public Class Accessors
         Public Overrides Function GetTypeCode() As TypeCode
             Return TypeCode.Double
         End Function
-        Public Overrides Function ToInt644() As Long
+        Public Overrides Function ToInt64() As Long
             Return CLng(Fix(Me._value))
         End Function
         Public Overrides Sub SetValue(ByVal value As Object)
@@ -199,6 +211,9 @@ Partial Public Class Accessors
         ''' Holds text. A stored Nothing is kept apart from an empty string.
         ''' </summary>
         Private _text As String
+        Public Sub New(ByVal value As String)
+            Me._text = value
+        End Sub
         Public Overrides Sub SetValue(ByVal value As Object)
             ' Convert.ToString(Nothing) returns an empty string, so Nothing is kept explicitly.
             ' Otherwise ToBoolean would report True for a cleared value.
@@ -230,6 +245,9 @@ Partial Public Class Accessors
     Partial Private NotInheritable Class Int16Value
         Inherits INumeric
         Private _value As Short
+        Public Sub New(ByVal value As Short)
+            Me._value = value
+        End Sub
         Public Overrides Function ToSByte() As SByte
             ' CSByte fits only from -128 to 127. With integer overflow checks on, other values
             ' throw OverflowException rather than wrapping.
@@ -280,6 +298,9 @@ Partial Public Class Accessors
     Partial Private NotInheritable Class UInt16Value
         Inherits INumeric
         Private _value As UShort
+        Public Sub New(ByVal value As UShort)
+            Me._value = value
+        End Sub
         Public Overrides Function ToConvertible() As AccessorBase
             Return New Int32Value(Me.ToInt32())
         End Function
@@ -317,6 +338,9 @@ Partial Public Class Accessors
     Partial Private NotInheritable Class BooleanValue
         Inherits INumeric
         Private _value As Boolean
+        Public Sub New(ByVal value As Boolean)
+            Me._value = value
+        End Sub
         Public Overrides Function ToObject() As Object
             Return Me._value
         End Function
@@ -345,6 +369,9 @@ Partial Public Class Accessors
     Partial Private NotInheritable Class CharValue
         Inherits INumeric
         Private _value As Char
+        Public Sub New(ByVal value As Char)
+            Me._value = value
+        End Sub
         ''' <summary>
         ''' AscW yields the UTF-16 code unit, from 0 to 65535. ToInt16 fits only up to 32767, and
         ''' ToByte and ToSByte fit only up to 255 and 127.
@@ -390,6 +417,9 @@ Partial Public Class Accessors
     Partial Private NotInheritable Class ByteValue
         Inherits INumeric
         Private _value As Byte
+        Public Sub New(ByVal value As Byte)
+            Me._value = value
+        End Sub
         Public Overrides Sub SetValue(ByVal value As Object)
             Me._value = Convert.ToByte(value)
         End Sub
@@ -468,6 +498,9 @@ Partial Public Class Accessors
     Partial Private NotInheritable Class UInt32Value
         Inherits INumeric
         Private _value As UInteger
+        Public Sub New(ByVal value As UInteger)
+            Me._value = value
+        End Sub
         Public Overrides Function ToObject() As Object
             Return Me._value
         End Function
@@ -512,6 +545,9 @@ Partial Public Class Accessors
     Partial Private NotInheritable Class UInt64Value
         Inherits INumeric
         Private _value As ULong
+        Public Sub New(ByVal value As ULong)
+            Me._value = value
+        End Sub
         Public Overrides Function ToUInt32() As UInteger
             Return CUInt(Me._value)
         End Function
@@ -526,7 +562,7 @@ Partial Public Class Accessors
         ''' 9223372036854775807.
         ''' </summary>
         Public Overrides Function ToConvertible() As AccessorBase
-            Return New Int64Value(Me.ToInt645())
+            Return New Int64Value(Me.ToInt64())
         End Function
         Public Overrides Function Clone() As INumeric
             Return New UInt64Value(Me._value)
@@ -546,7 +582,7 @@ Partial Public Class Accessors
         ''' <summary>
         ''' CLng fits only ULong values up to Long.MaxValue.
         ''' </summary>
-        Public Overrides Function ToInt645() As Long
+        Public Overrides Function ToInt64() As Long
             Return CLng(Me._value)
         End Function
         Public Overrides Function ToByte() As Byte
@@ -562,6 +598,9 @@ Partial Public Class Accessors
         ''' Holds any object. ToBoolean reflects only whether the object is Nothing.
         ''' </summary>
         Private _value As Object
+        Public Sub New(ByVal value As Object)
+            Me._value = value
+        End Sub
         Public Overrides Function Clone() As INumeric
             Return New NullValue(Me._value)
         End Function
@@ -621,5 +660,282 @@ Partial Public Class Accessors
         Public Overrides Function ToInt16() As Short
             Return Me._inner.ToInt16()
         End Function
+        Public Overrides Function ToObject() As Object
+            Return Me._inner.ToObject()
+        End Function
     End Class
+    ''' <summary>
+    ''' The root of every holder. A conversion that a holder does not override goes through
+    ''' ToConvertible, and so does GetTypeCode. The Read, Store, HasValue and GetElement members
+    ''' are plain names for the overridable members.
+    ''' </summary>
+    Friend MustInherit Class INumeric
+        Public MustOverride Function ToObject() As Object
+        Public MustOverride Sub SetValue(ByVal value As Object)
+        Public MustOverride Function ToConvertible() As AccessorBase
+        Public Overridable Function ToSByte() As SByte
+            Return Me.ToConvertible().ToSByte()
+        End Function
+        Public Overridable Function ToByte() As Byte
+            Return Me.ToConvertible().ToByte()
+        End Function
+        Public Overridable Function ToInt16() As Short
+            Return Me.ToConvertible().ToInt16()
+        End Function
+        Public Overridable Function ToUInt16() As UShort
+            Return Me.ToConvertible().ToUInt16()
+        End Function
+        Public Overridable Function ToInt32() As Integer
+            Return Me.ToConvertible().ToInt32()
+        End Function
+        Public Overridable Function ToUInt32() As UInteger
+            Return Me.ToConvertible().ToUInt32()
+        End Function
+        Public Overridable Function ToInt64() As Long
+            Return Me.ToConvertible().ToInt64()
+        End Function
+        Public Overridable Function ToUInt64() As ULong
+            Return Me.ToConvertible().ToUInt64()
+        End Function
+        Public Overridable Function ToSingle() As Single
+            Return Me.ToConvertible().ToSingle()
+        End Function
+        Public Overridable Function ToDouble() As Double
+            Return Me.ToConvertible().ToDouble()
+        End Function
+        Public Overridable Function ToIntPtr() As IntPtr
+            Return Me.ToConvertible().ToIntPtr()
+        End Function
+        Public Overridable Function ToUIntPtr() As UIntPtr
+            Return Me.ToConvertible().ToUIntPtr()
+        End Function
+        Public Overridable Function ToChar() As Char
+            Return Me.ToConvertible().ToChar()
+        End Function
+        Public Overridable Function ToBoolean() As Boolean
+            Return Me.ToConvertible().ToBoolean()
+        End Function
+        Public Overridable Function GetTypeCode() As TypeCode
+            Return Me.ToConvertible().GetTypeCode()
+        End Function
+        Public Overridable Function ChangeType(ByVal type As Type, ByVal instance As Boolean) As Object
+            Return Me.ToConvertible().ChangeType(type, instance)
+        End Function
+        Public Overridable Function Clone() As INumeric
+            Return DirectCast(Me.MemberwiseClone(), INumeric)
+        End Function
+        Public Overridable Function ToNumeric() As INumeric
+            Return Me
+        End Function
+        Public Overridable Function GetValueType() As Type
+            Dim value As Object = Me.ToObject()
+            If value Is Nothing Then
+                Return GetType(Object)
+            End If
+            Return value.GetType()
+        End Function
+        Public Overridable Sub SetField(ByVal field As Reflection.FieldInfo, ByVal value As Object)
+            field.SetValue(Me.ToObject(), value)
+        End Sub
+        Public Overridable Function IsAvailable() As Boolean
+            Return True
+        End Function
+        Public Function ReadSByte() As SByte
+            Return Me.ToSByte()
+        End Function
+        Public Function ReadByte() As Byte
+            Return Me.ToByte()
+        End Function
+        Public Function ReadInt16() As Short
+            Return Me.ToInt16()
+        End Function
+        Public Function ReadUInt16() As UShort
+            Return Me.ToUInt16()
+        End Function
+        Public Function ReadInt32() As Integer
+            Return Me.ToInt32()
+        End Function
+        Public Function ReadUInt32() As UInteger
+            Return Me.ToUInt32()
+        End Function
+        Public Function ReadInt64() As Long
+            Return Me.ToInt64()
+        End Function
+        Public Function ReadUInt64() As ULong
+            Return Me.ToUInt64()
+        End Function
+        Public Function ReadSingle() As Single
+            Return Me.ToSingle()
+        End Function
+        Public Function ReadDouble() As Double
+            Return Me.ToDouble()
+        End Function
+        Public Function ReadIntPtr() As IntPtr
+            Return Me.ToIntPtr()
+        End Function
+        Public Function ReadUIntPtr() As UIntPtr
+            Return Me.ToUIntPtr()
+        End Function
+        Public Function ReadObject() As Object
+            Return Me.ToObject()
+        End Function
+        Public Function GetElement() As Object
+            Return Me.ToObject()
+        End Function
+        Public Function HasValue() As Boolean
+            Return Me.ToBoolean()
+        End Function
+        Public Sub Store(ByVal value As Object)
+            Me.SetValue(value)
+        End Sub
+    End Class
+    ''' <summary>
+    ''' A holder that is its own convertible form. A conversion that it does not override converts
+    ''' ToObject with System.Convert, and its type code follows GetValueType.
+    ''' </summary>
+    Friend MustInherit Class AccessorBase
+        Inherits INumeric
+        Public Overrides Function ToConvertible() As AccessorBase
+            Return Me
+        End Function
+        Public Overrides Function ToSByte() As SByte
+            Return Convert.ToSByte(Me.ToObject())
+        End Function
+        Public Overrides Function ToByte() As Byte
+            Return Convert.ToByte(Me.ToObject())
+        End Function
+        Public Overrides Function ToInt16() As Short
+            Return Convert.ToInt16(Me.ToObject())
+        End Function
+        Public Overrides Function ToUInt16() As UShort
+            Return Convert.ToUInt16(Me.ToObject())
+        End Function
+        Public Overrides Function ToInt32() As Integer
+            Return Convert.ToInt32(Me.ToObject())
+        End Function
+        Public Overrides Function ToUInt32() As UInteger
+            Return Convert.ToUInt32(Me.ToObject())
+        End Function
+        Public Overrides Function ToInt64() As Long
+            Return Convert.ToInt64(Me.ToObject())
+        End Function
+        Public Overrides Function ToUInt64() As ULong
+            Return Convert.ToUInt64(Me.ToObject())
+        End Function
+        Public Overrides Function ToSingle() As Single
+            Return Convert.ToSingle(Me.ToObject())
+        End Function
+        Public Overrides Function ToDouble() As Double
+            Return Convert.ToDouble(Me.ToObject())
+        End Function
+        Public Overrides Function ToChar() As Char
+            Return Convert.ToChar(Me.ToObject())
+        End Function
+        Public Overrides Function ToBoolean() As Boolean
+            Return Convert.ToBoolean(Me.ToObject())
+        End Function
+        Public Overrides Function ToIntPtr() As IntPtr
+            If 4 = IntPtr.Size Then
+                Return New IntPtr(Convert.ToInt32(Me.ToObject()))
+            End If
+            Return New IntPtr(Convert.ToInt64(Me.ToObject()))
+        End Function
+        Public Overrides Function ToUIntPtr() As UIntPtr
+            If 4 = IntPtr.Size Then
+                Return New UIntPtr(Convert.ToUInt32(Me.ToObject()))
+            End If
+            Return New UIntPtr(Convert.ToUInt64(Me.ToObject()))
+        End Function
+        Public Overrides Function GetTypeCode() As TypeCode
+            Return Type.GetTypeCode(Me.GetValueType())
+        End Function
+        Public Overrides Function ChangeType(ByVal type As Type, ByVal instance As Boolean) As Object
+            Return Convert.ChangeType(Me.ToObject(), type)
+        End Function
+    End Class
+    ''' <summary>
+    ''' Points at a value stored elsewhere. ToNumeric gives a fresh holder of that value.
+    ''' </summary>
+    Friend MustInherit Class ElementAccessor
+        Inherits AccessorBase
+        Public Overrides Function ToNumeric() As INumeric
+            Return FromObject(Me.ToObject())
+        End Function
+    End Class
+    Friend NotInheritable Class Int32Value
+        Inherits AccessorBase
+        Private _value As Integer
+        Public Sub New(ByVal value As Integer)
+            Me._value = value
+        End Sub
+        Public Overrides Function ToObject() As Object
+            Return Me._value
+        End Function
+        Public Overrides Sub SetValue(ByVal value As Object)
+            Me._value = Convert.ToInt32(value)
+        End Sub
+    End Class
+    Friend NotInheritable Class Int64Value
+        Inherits AccessorBase
+        Private _value As Long
+        Public Sub New(ByVal value As Long)
+            Me._value = value
+        End Sub
+        Public Overrides Function ToObject() As Object
+            Return Me._value
+        End Function
+        Public Overrides Sub SetValue(ByVal value As Object)
+            Me._value = Convert.ToInt64(value)
+        End Sub
+    End Class
+    ''' <summary>
+    ''' Gives the holder of a value: Nothing, and any object without a holder of its own, goes to
+    ''' NullValue.
+    ''' </summary>
+    Friend Shared Function FromObject(ByVal value As Object) As INumeric
+        If TypeOf value Is [Enum] Then
+            Return New EnumAccessor(DirectCast(value, [Enum]))
+        ElseIf TypeOf value Is IntPtr Then
+            Return New IntPtrAccessor(DirectCast(value, IntPtr))
+        ElseIf TypeOf value Is UIntPtr Then
+            Return New UIntPtrAccessor(DirectCast(value, UIntPtr))
+        ElseIf TypeOf value Is Reflection.MethodBase Then
+            Return New MethodAccessor(DirectCast(value, Reflection.MethodBase))
+        End If
+        Select Case Convert.GetTypeCode(value)
+            Case TypeCode.Boolean
+                Return New BooleanValue(DirectCast(value, Boolean))
+            Case TypeCode.Char
+                Return New CharValue(DirectCast(value, Char))
+            Case TypeCode.SByte
+                Return New SByteValue(DirectCast(value, SByte))
+            Case TypeCode.Byte
+                Return New ByteValue(DirectCast(value, Byte))
+            Case TypeCode.Int16
+                Return New Int16Value(DirectCast(value, Short))
+            Case TypeCode.UInt16
+                Return New UInt16Value(DirectCast(value, UShort))
+            Case TypeCode.Int32
+                Return New Int32Value(DirectCast(value, Integer))
+            Case TypeCode.UInt32
+                Return New UInt32Value(DirectCast(value, UInteger))
+            Case TypeCode.Int64
+                Return New Int64Value(DirectCast(value, Long))
+            Case TypeCode.UInt64
+                Return New UInt64Value(DirectCast(value, ULong))
+            Case TypeCode.Single
+                Return New SingleValue(DirectCast(value, Single))
+            Case TypeCode.Double
+                Return New DoubleValue(DirectCast(value, Double))
+            Case TypeCode.String
+                Return New StringValue(DirectCast(value, String))
+        End Select
+        Return New NullValue(value)
+    End Function
+    ''' <summary>
+    ''' Gives the holder of an enum's underlying integral value.
+    ''' </summary>
+    Friend Shared Function WrapEnum(ByVal value As [Enum]) As INumeric
+        Return FromObject(Convert.ChangeType(value, [Enum].GetUnderlyingType(value.GetType())))
+    End Function
 End Class
