@@ -4,5 +4,5 @@ Partial Public Class ReservationForm
     ''' </summary>
     Friend Shared LastIds() As Integer
     Dim res_id As Integer
-    Dim dbRes As Cdb
+    Dim dbRes As DbHelper
 End Class
