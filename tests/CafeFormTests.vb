@@ -105,6 +105,18 @@ Public Class CafeFormTests
     End Sub
 
     <Fact>
+    Public Sub MenusSwitchScreensAndEndTheProgram()
+        form.TableModeToolStripMenuItem.PerformClick()
+        Dim reservations = Application.OpenForms.OfType(Of ReservationForm)().Single()
+        Assert.True(reservations.Visible)
+        reservations.StandardModeToolStripMenuItem.PerformClick()
+        Assert.True(reservations.IsDisposed)
+        Assert.True(form.Visible)
+        form.LogOutToolStripMenuItem.PerformClick()
+        Assert.True(form.IsDisposed)
+    End Sub
+
+    <Fact>
     Public Sub ExitEndsTheProgram()
         Assert.True(ClickOnOwnThread(Function()
                                          Dim cafe As New CafeForm()
