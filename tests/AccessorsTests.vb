@@ -1,6 +1,5 @@
 Imports System.Reflection
 Imports System.Runtime.InteropServices
-Imports Xunit
 
 Public Class AccessorsTests
     Public Structure Slot

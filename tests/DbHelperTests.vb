@@ -1,5 +1,4 @@
-Imports Xunit
-
+' The tests share one database and one display, so they run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class DbHelperTests

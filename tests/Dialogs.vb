@@ -1,5 +1,3 @@
-Imports System.Windows.Forms
-
 Friend Module Dialogs
     ''' <summary>
     ''' Runs a click that shows a modal message box, closes the box, and tells whether one was shown.
