@@ -146,8 +146,8 @@ Partial Public Class Accessors
         End Function
 
         Public Overrides Function ToBoolean() As Boolean
-            ' Only the tail is checked. The head is not required for HasValue to return True.
-            Return _tail IsNot Nothing
+            ' Only the tail's own HasValue is checked. The head is not required for HasValue to return True.
+            Return _tail.HasValue()
         End Function
 
         Public Overrides Function Clone() As INumeric

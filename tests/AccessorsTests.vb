@@ -164,5 +164,7 @@ Public Class AccessorsTests
         Assert.Equal("3", head.ToObject())
         Assert.Equal(3S, pair.ToObject())
         Assert.Equal(GetType(Short), pair.GetValueType())
+        Assert.True(pair.HasValue())
+        Assert.False(Make("PairAccessor", Wrap(IntPtr.Zero), head).HasValue())
     End Sub
 End Class
