@@ -11,8 +11,8 @@ Partial Public Class Accessors
         ''' </summary>
         Private _inner As INumeric
 
-        Public Sub New(__inner As INumeric)
-            _inner = __inner
+        Public Sub New(inner As INumeric)
+            _inner = inner
         End Sub
 
         Public Overrides Function ToBoolean() As Boolean
@@ -52,9 +52,9 @@ Partial Public Class Accessors
             Throw New InvalidOperationException()
         End Function
 
-        Public Overrides Sub SetValue(__value As Object)
+        Public Overrides Sub SetValue(value As Object)
             Threading.Thread.MemoryBarrier()
-            _inner.Store(__value)
+            _inner.Store(value)
         End Sub
 
         Public Overrides Function ToUInt32() As UInteger
@@ -101,9 +101,9 @@ Partial Public Class Accessors
             Return result
         End Function
 
-        Public Overrides Sub SetField(__field As Reflection.FieldInfo, __objValue As Object)
+        Public Overrides Sub SetField(field As Reflection.FieldInfo, value As Object)
             Threading.Thread.MemoryBarrier()
-            _inner.SetField(__field, __objValue)
+            _inner.SetField(field, value)
         End Sub
 
         Public Overrides Function ToInt64() As Long
@@ -125,19 +125,19 @@ Partial Public Class Accessors
         Private _head As INumeric
         Private _tail As INumeric
 
-        Public Sub New(__tail As INumeric, __head As INumeric)
-            _tail = __tail
-            _head = __head
+        Public Sub New(tail As INumeric, head As INumeric)
+            _tail = tail
+            _head = head
         End Sub
 
         Public Overrides Function GetValueType() As Type
             Return _tail.GetValueType()
         End Function
 
-        Public Overrides Sub SetValue(__value As Object)
+        Public Overrides Sub SetValue(value As Object)
             ' The tail is written first, and the head receives the value read back from the tail,
             ' not the raw argument. This way the head sees whatever conversion the tail applied.
-            _tail.Store(__value)
+            _tail.Store(value)
             _head.Store(_tail.ReadObject())
         End Sub
 
@@ -160,9 +160,9 @@ Partial Public Class Accessors
         Private _owner As INumeric
         Private _field As Reflection.FieldInfo
 
-        Public Sub New(__field As Reflection.FieldInfo, __owner As INumeric)
-            _field = __field
-            _owner = __owner
+        Public Sub New(field As Reflection.FieldInfo, owner As INumeric)
+            _field = field
+            _owner = owner
         End Sub
 
         Public Overrides Function Clone() As INumeric
@@ -186,10 +186,10 @@ Partial Public Class Accessors
             Return _field.FieldType
         End Function
 
-        Public Overrides Sub SetValue(__value As Object)
+        Public Overrides Sub SetValue(value As Object)
             ' Writing goes through the owner so that an owner holding a value-type copy, such as
             ' an array element, can write the changed box back.
-            _owner.SetField(_field, __value)
+            _owner.SetField(_field, value)
         End Sub
     End Class
 
@@ -198,9 +198,9 @@ Partial Public Class Accessors
         Private _index As Integer
         Private _array As Array
 
-        Public Sub New(__array As Array, __index As Integer)
-            _array = __array
-            _index = __index
+        Public Sub New(array As Array, index As Integer)
+            _array = array
+            _index = index
         End Sub
 
         Public Overrides Function GetValueType() As Type
@@ -212,15 +212,15 @@ Partial Public Class Accessors
         ''' changes only that copy. Store then writes the box back into the array. Reference-type
         ''' elements are changed in place and need no write-back.
         ''' </summary>
-        Public Overrides Sub SetField(__field As Reflection.FieldInfo, __objValue As Object)
+        Public Overrides Sub SetField(field As Reflection.FieldInfo, value As Object)
             Dim v = GetElement()
             If TypeOf v Is ValueType Then
                 ' Held as ValueType, the box is not copied when passed on, as an Object would be.
                 Dim box As ValueType = DirectCast(v, ValueType)
-                __field.SetValue(box, __objValue)
+                field.SetValue(box, value)
                 Store(box)
             Else
-                __field.SetValue(v, __objValue)
+                field.SetValue(v, value)
             End If
         End Sub
 
@@ -232,7 +232,7 @@ Partial Public Class Accessors
             Return New ArrayAccessor(_array, _index)
         End Function
 
-        Public Overrides Sub SetValue(__value As Object)
+        Public Overrides Sub SetValue(value As Object)
             ' Converts to the array's exact element type first, because Array.SetValue does not
             ' narrow. Convert throws OverflowException when the value does not fit, so 300 into a
             ' Byte array fails. A Double is rounded, so 2.5 stored into an Int32 array becomes 2.
@@ -240,25 +240,25 @@ Partial Public Class Accessors
             Dim t = Type.GetTypeCode(_array.GetType.GetElementType)
             Select Case t
                 Case TypeCode.SByte
-                    _array.SetValue(Convert.ToSByte(__value), _index)
+                    _array.SetValue(Convert.ToSByte(value), _index)
                 Case TypeCode.Byte
-                    _array.SetValue(Convert.ToByte(__value), _index)
+                    _array.SetValue(Convert.ToByte(value), _index)
                 Case TypeCode.Char
-                    _array.SetValue(Convert.ToChar(__value), _index)
+                    _array.SetValue(Convert.ToChar(value), _index)
                 Case TypeCode.Int16
-                    _array.SetValue(Convert.ToInt16(__value), _index)
+                    _array.SetValue(Convert.ToInt16(value), _index)
                 Case TypeCode.UInt16
-                    _array.SetValue(Convert.ToUInt16(__value), _index)
+                    _array.SetValue(Convert.ToUInt16(value), _index)
                 Case TypeCode.Int32
-                    _array.SetValue(Convert.ToInt32(__value), _index)
+                    _array.SetValue(Convert.ToInt32(value), _index)
                 Case TypeCode.UInt32
-                    _array.SetValue(Convert.ToUInt32(__value), _index)
+                    _array.SetValue(Convert.ToUInt32(value), _index)
                 Case TypeCode.Int64
-                    _array.SetValue(Convert.ToInt64(__value), _index)
+                    _array.SetValue(Convert.ToInt64(value), _index)
                 Case TypeCode.UInt64
-                    _array.SetValue(Convert.ToUInt64(__value), _index)
+                    _array.SetValue(Convert.ToUInt64(value), _index)
                 Case Else
-                    _array.SetValue(__value, _index)
+                    _array.SetValue(value, _index)
             End Select
         End Sub
     End Class
@@ -267,13 +267,13 @@ Partial Public Class Accessors
         Inherits AccessorBase
         Private _method As Reflection.MethodBase
 
-        Public Sub New(__method As Reflection.MethodBase)
-            _method = __method
+        Public Sub New(method As Reflection.MethodBase)
+            _method = method
         End Sub
 
-        Public Overrides Sub SetValue(__value As Object)
+        Public Overrides Sub SetValue(value As Object)
             ' Any object that is not a MethodBase throws InvalidCastException.
-            _method = DirectCast(__value, Reflection.MethodBase)
+            _method = DirectCast(value, Reflection.MethodBase)
         End Sub
 
         Public Overrides Function ToIntPtr() As IntPtr
@@ -300,8 +300,8 @@ Partial Public Class Accessors
         Private _inner As INumeric
         Private _pointer As IntPtr
 
-        Public Sub New(__ptr As IntPtr)
-            _pointer = __ptr
+        Public Sub New(pointer As IntPtr)
+            _pointer = pointer
             _inner = WrapIntPtr(_pointer)
         End Sub
 
@@ -309,8 +309,8 @@ Partial Public Class Accessors
         ''' The pointer and its numeric wrapper are replaced together, so numeric reads always match
         ''' the stored pointer.
         ''' </summary>
-        Public Overrides Sub SetValue(__value As Object)
-            _pointer = DirectCast(__value, IntPtr)
+        Public Overrides Sub SetValue(value As Object)
+            _pointer = DirectCast(value, IntPtr)
             _inner = WrapIntPtr(_pointer)
         End Sub
 
@@ -350,14 +350,14 @@ Partial Public Class Accessors
         Public Overrides Function ToUInt64() As ULong
             Return _inner.ReadUInt64()
         End Function
-        Private Shared Function WrapIntPtr(__ptr As IntPtr) As INumeric
+        Private Shared Function WrapIntPtr(pointer As IntPtr) As INumeric
             ' Chooses the wrapper width from the process pointer size. IntPtr.ToInt32 throws on a
             ' 64-bit process when the value does not fit in 32 bits.
             Select Case IntPtr.Size
                 Case 4
-                    Return New Int32Value(__ptr.ToInt32)
+                    Return New Int32Value(pointer.ToInt32)
                 Case Else
-                    Return New Int64Value(__ptr.ToInt64)
+                    Return New Int64Value(pointer.ToInt64)
             End Select
         End Function
         Public Overrides Function ToSingle() As Single
@@ -372,8 +372,8 @@ Partial Public Class Accessors
         Public Overrides Function GetTypeCode() As TypeCode
             Return _inner.GetTypeCode()
         End Function
-        Public Overrides Function ChangeType(__type As System.Type, __instance As Boolean) As Object
-            Return _inner.ChangeType(__type, __instance)
+        Public Overrides Function ChangeType(type As System.Type, instance As Boolean) As Object
+            Return _inner.ChangeType(type, instance)
         End Function
         Public Overrides Function ToUIntPtr() As UIntPtr
             Return _inner.ReadUIntPtr()
@@ -389,20 +389,20 @@ Partial Public Class Accessors
         Private _inner As INumeric
         Private _pointer As UIntPtr
 
-        Public Sub New(__ptr As UIntPtr)
-            _pointer = __ptr
+        Public Sub New(pointer As UIntPtr)
+            _pointer = pointer
             _inner = WrapUIntPtr(_pointer)
         End Sub
 
-        Private Shared Function WrapUIntPtr(__ptr As UIntPtr) As INumeric
+        Private Shared Function WrapUIntPtr(pointer As UIntPtr) As INumeric
             Select Case IntPtr.Size
                 Case 4
                     ' Reinterprets the unsigned bits as a signed value of the same width instead
                     ' of converting, so values above the signed maximum do not overflow. On a
                     ' 4-byte process, &HFFFFFFFFUI is wrapped as Int32 -1.
-                    Return New Int32Value(BitConverter.ToInt32(BitConverter.GetBytes(__ptr.ToUInt32()), 0))
+                    Return New Int32Value(BitConverter.ToInt32(BitConverter.GetBytes(pointer.ToUInt32()), 0))
                 Case Else
-                    Return New Int64Value(BitConverter.ToInt64(BitConverter.GetBytes(__ptr.ToUInt64()), 0))
+                    Return New Int64Value(BitConverter.ToInt64(BitConverter.GetBytes(pointer.ToUInt64()), 0))
             End Select
         End Function
 
@@ -410,8 +410,8 @@ Partial Public Class Accessors
             Return New UIntPtrAccessor(_pointer)
         End Function
 
-        Public Overrides Sub SetValue(__value As Object)
-            _pointer = DirectCast(__value, UIntPtr)
+        Public Overrides Sub SetValue(value As Object)
+            _pointer = DirectCast(value, UIntPtr)
             _inner = WrapUIntPtr(_pointer)
         End Sub
 
@@ -421,8 +421,8 @@ Partial Public Class Accessors
             Return _P
         End Function
 
-        Public Overrides Function ChangeType(__type As System.Type, __instance As Boolean) As Object
-            Return _inner.ChangeType(__type, __instance)
+        Public Overrides Function ChangeType(type As System.Type, instance As Boolean) As Object
+            Return _inner.ChangeType(type, instance)
         End Function
 
         Public Overrides Function ToIntPtr() As IntPtr
@@ -475,8 +475,8 @@ Partial Public Class Accessors
         Private _inner As INumeric
         Private _enumValue As [Enum]
 
-        Public Sub New(__value As [Enum])
-            SetValue(__value)
+        Public Sub New(value As [Enum])
+            SetValue(value)
         End Sub
 
         Public Overrides Function ToSByte() As SByte
@@ -487,8 +487,8 @@ Partial Public Class Accessors
             Return _inner.GetTypeCode()
         End Function
 
-        Public Overrides Function ChangeType(__type As System.Type, __instance As Boolean) As Object
-            Return _inner.ChangeType(__type, __instance)
+        Public Overrides Function ChangeType(type As System.Type, instance As Boolean) As Object
+            Return _inner.ChangeType(type, instance)
         End Function
 
         Public Overrides Function ToIntPtr() As IntPtr
@@ -544,13 +544,13 @@ Partial Public Class Accessors
             Return _enumValue
         End Function
 
-        Public Overrides Sub SetValue(__value As Object)
+        Public Overrides Sub SetValue(value As Object)
             ' Nothing is rejected with ArgumentException before the cast. A value that is not an
             ' enum fails the DirectCast with InvalidCastException.
-            If __value Is Nothing Then
+            If value Is Nothing Then
                 Throw New ArgumentException()
             End If
-            _enumValue = DirectCast(__value, [Enum])
+            _enumValue = DirectCast(value, [Enum])
             ' The numeric wrapper is rebuilt on every store, so numeric reads follow the current
             ' enum value.
             _inner = WrapEnum(_enumValue)
