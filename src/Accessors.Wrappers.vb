@@ -174,8 +174,7 @@ Partial Public Class Accessors
             ' with Marshal.PtrToStructure, and the field is read from that copy. All other owners,
             ' including pointers to non-value types, fall through to ReadObject.
             If _owner.GetValueType().IsPointer OrElse _owner.GetValueType() Is GetType(IntPtr) Then
-                Dim declType = _field.DeclaringType
-                If declType.IsValueType Then
+                If _field.DeclaringType.IsValueType Then
                     Return _field.GetValue(Marshal.PtrToStructure(_owner.ReadIntPtr(), _field.DeclaringType))
                 End If
             End If
@@ -237,8 +236,7 @@ Partial Public Class Accessors
             ' narrow. Convert throws OverflowException when the value does not fit, so 300 into a
             ' Byte array fails. A Double is rounded, so 2.5 stored into an Int32 array becomes 2.
             ' Element types without a case get the value unconverted.
-            Dim t = Type.GetTypeCode(_array.GetType.GetElementType)
-            Select Case t
+            Select Case Type.GetTypeCode(_array.GetType.GetElementType)
                 Case TypeCode.SByte
                     _array.SetValue(Convert.ToSByte(value), _index)
                 Case TypeCode.Byte
@@ -417,8 +415,7 @@ Partial Public Class Accessors
 
         Public Overrides Function ToObject() As Object
             ' The UIntPtr is boxed on return, so the box does not follow later Store calls.
-            Dim _P = _pointer
-            Return _P
+            Return _pointer
         End Function
 
         Public Overrides Function ChangeType(type As System.Type, instance As Boolean) As Object
