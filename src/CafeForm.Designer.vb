@@ -27,7 +27,7 @@ Partial Class CafeForm
         Dim Cafe_NameLabel As System.Windows.Forms.Label
         Dim Cafe_PackageLabel As System.Windows.Forms.Label
         Dim Cafe_PriceLabel As System.Windows.Forms.Label
-        Me.listing = New Resources2.ListingControls()
+        Me.listing = New Resources.ListingControls()
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.FileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()

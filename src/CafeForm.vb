@@ -5,7 +5,7 @@ Partial Public Class CafeForm
     ''' <summary>
     ''' ListingControls is a class, so this is Nothing until an instance is assigned.
     ''' </summary>
-    Dim listing As Resources2.ListingControls
+    Dim listing As Resources.ListingControls
 
     Private Sub CafeForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         dbCafe = New DbHelper("Cafe")

@@ -1,6 +1,6 @@
 <Global.System.CodeDom.Compiler.GeneratedCode("System.Resources.Tools.StronglyTypedResourceBuilder", "16.0.0.0"), _
  Global.Microsoft.VisualBasic.HideModuleName()> _
-Friend Module Resources2
+Friend Module Resources
     Private resourceMan As System.Resources.ResourceManager
     Private resourceCulture As System.Globalization.CultureInfo
 
