@@ -212,14 +212,14 @@ Partial Public Class Accessors
         ''' elements are changed in place and need no write-back.
         ''' </summary>
         Public Overrides Sub SetField(field As Reflection.FieldInfo, value As Object)
-            Dim v = GetElement()
-            If TypeOf v Is ValueType Then
+            Dim element = GetElement()
+            If TypeOf element Is ValueType Then
                 ' Held as ValueType, the box is not copied when passed on, as an Object would be.
-                Dim box As ValueType = DirectCast(v, ValueType)
+                Dim box As ValueType = DirectCast(element, ValueType)
                 field.SetValue(box, value)
                 Store(box)
             Else
-                field.SetValue(v, value)
+                field.SetValue(element, value)
             End If
         End Sub
 
